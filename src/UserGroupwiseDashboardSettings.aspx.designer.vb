@@ -390,7 +390,6 @@ Namespace ASP
             Me.UpdatePanel1 = panel
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
             panel.ID = "UpdatePanel1"
-            CType(panel, IAttributeAccessor).SetAttribute("class", "panelStyle")
             Return panel
         End Function
 
