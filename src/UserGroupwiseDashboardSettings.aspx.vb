@@ -22,6 +22,49 @@ Partial Public Class PharmacyStore_UserGroupwiseDashboardSettings
         cmbUsers.Items.Insert(0, New ListItem("--Select--", "0"))
     End Sub
 
+    Protected Sub cmbUsers_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbUsers.SelectedIndexChanged
+        BindDashboards()
+    End Sub
+
+    Protected Sub btnReset_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnReset.ServerClick
+        cmbUsers.SelectedIndex = 0
+        BindDashboards()
+    End Sub
+
+    ' Mono's HtmlSelect clears its markup options when the row is data-bound: bind them back from a copy.
+    Protected Sub RptDasboard_ItemCreated(ByVal sender As Object, ByVal e As RepeaterItemEventArgs) Handles RptDasboard.ItemCreated
+        For Each id As String In New String() {"cmbType", "cmbDimension"}
+            Dim list As HtmlSelect = CType(e.Item.FindControl(id), HtmlSelect)
+            If list Is Nothing Then Continue For
+            list.DataSource = list.Items.Cast(Of ListItem)().Select(Function(source) New ListItem(source.Text, source.Value)).ToList()
+            list.DataTextField = "Text"
+            list.DataValueField = "Value"
+        Next
+    End Sub
+
+    Protected Sub RptDasboard_ItemDataBound(ByVal sender As Object, ByVal e As RepeaterItemEventArgs) Handles RptDasboard.ItemDataBound
+        If e.Item.DataItem Is Nothing Then Return
+        CType(e.Item.FindControl("cmbType"), HtmlSelect).Value = e.Item.DataItem("CHARTTYPE")
+        CType(e.Item.FindControl("cmbDimension"), HtmlSelect).Value = e.Item.DataItem("DIMENSION")
+        CType(e.Item.FindControl("chkActive"), HtmlInputCheckBox).Checked = e.Item.DataItem("ACTIVE")
+    End Sub
+
+    ' Lists every dashboard with the chosen group's settings, or hides the list when no group is chosen.
+    Private Sub BindDashboards()
+        Dim chosen As Boolean = cmbUsers.SelectedIndex > 0
+        RptDasboard.DataSource = If(chosen, GetTable("SELECT d.db_code, d.dbc_displayname, d.dbc_dashboardnote, s.displayorder, " &
+            "COALESCE(s.charttype, 'CO') AS charttype, COALESCE(s.dimension, '2D') AS dimension, COALESCE(s.active, FALSE) AS active " &
+            "FROM dashboards d LEFT JOIN usergroup_dashboards s ON s.db_code = d.db_code AND s.ug_code = @p0 " &
+            "ORDER BY s.displayorder NULLS LAST, d.dbc_displayname", CInt(cmbUsers.SelectedValue)), Nothing)
+        RptDasboard.DataBind()
+        chkAll.Checked = False
+        ' Mono's Style keeps what it parsed before the view state was loaded: setting the attribute anew refreshes it.
+        divDash.Attributes("style") = divDash.Attributes("style")
+        btnReset.Attributes("style") = btnReset.Attributes("style")
+        divDash.Style("display") = If(chosen, "block", "none")
+        btnReset.Style("display") = If(chosen, "inline-block", "none")
+    End Sub
+
     Private Shared ReadOnly Property ConnectionString() As String
         Get
             Return System.Configuration.ConfigurationManager.ConnectionStrings("PharmacyStore").ConnectionString

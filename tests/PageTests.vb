@@ -1,5 +1,7 @@
 ' Each job of the page, run against the started site and its database (db/schema.sql's sample rows).
 Public Class PageTests
+    Private Const Pharmacists As String = "2"
+
     <Fact>
     Public Sub OpeningListsTheUserGroupsWithTheListHidden()
         Dim page As New PageSession()
@@ -7,5 +9,50 @@ Public Class PageTests
         Assert.Equal({"--Select--", "Administrators", "Cashiers", "Pharmacists", "Store Managers"}, options)
         Assert.False(page.Shown("divDash"))
         Assert.False(page.Shown("btnReset"))
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingAGroupListsEveryDashboardWithThatGroupsSettings()
+        Dim page As New PageSession()
+        page.Post("cmbUsers", "cmbUsers", Pharmacists)
+        Assert.Equal({"1|Stock Expiry|PI|3D|1|True", "2|Daily Sales|DO|2D|2|False",
+                      "3|Purchase Summary|CO|2D||False", "4|Top Selling Items|CO|2D||False"}, page.Rows())
+        Assert.True(page.Shown("divDash"))
+        Assert.True(page.Shown("btnReset"))
+
+        page.Post("cmbUsers", "cmbUsers", "1")
+        Assert.Equal("1|Daily Sales|CO|3D|1|True", page.Rows()(0))
+
+        page.Post("cmbUsers", "cmbUsers", "0")
+        Assert.Empty(page.Rows())
+        Assert.False(page.Shown("divDash"))
+    End Sub
+
+    <Fact>
+    Public Sub CheckAllTicksAndClearsEveryActiveBox()
+        Dim page As New PageSession()
+        page.Post("cmbUsers", "cmbUsers", Pharmacists)
+        Dim dom As String = page.RunInBrowser("var all = document.getElementById('chkAll'), seen = [];" &
+            "function boxes() { return Array.prototype.map.call(document.getElementsByClassName('chkclass'), function (c) { return c.checked; }).join(); }" &
+            "all.click(); seen.push(boxes()); all.click(); seen.push(boxes()); document.body.setAttribute('data-seen', seen.join(' / '));")
+        Assert.Contains("data-seen=""true,true,true,true / false,false,false,false""", dom)
+    End Sub
+
+    <Fact>
+    Public Sub CloseClosesTheWindow()
+        Dim dom As String = New PageSession().RunInBrowser("window.close = function () { document.body.setAttribute('data-closed', 'yes'); };" &
+            "document.getElementById('btnClose').click();")
+        Assert.Contains("data-closed=""yes""", dom)
+    End Sub
+
+    <Fact>
+    Public Sub ResetReturnsToTheOpeningState()
+        Dim page As New PageSession()
+        page.Post("cmbUsers", "cmbUsers", Pharmacists)
+        page.Post("btnReset")
+        Assert.Equal("0", page.FormFields()("cmbUsers"))
+        Assert.False(page.Shown("divDash"))
+        Assert.False(page.Shown("btnReset"))
+        Assert.Empty(page.Rows())
     End Sub
 End Class
