@@ -31,6 +31,46 @@ Partial Public Class PharmacyStore_UserGroupwiseDashboardSettings
         BindDashboards()
     End Sub
 
+    Protected Sub btnSave_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.ServerClick
+        If cmbUsers.SelectedIndex <= 0 Then
+            ShowMessage("Please select a user group.")
+            Return
+        End If
+        Dim orders As New List(Of Object)
+        For Each item As RepeaterItem In RptDasboard.Items
+            Dim text As String = CType(item.FindControl("txtOrder"), HtmlInputText).Value.Trim()
+            Dim order As Integer
+            If text <> "" AndAlso Not Integer.TryParse(text, order) Then
+                Dim name As Object = GetTable("SELECT dbc_displayname FROM dashboards WHERE db_code = @p0", CInt(RowValue(item, "hiddbslno"))).Rows(0)(0)
+                ShowMessage("Display order of " & name & " must be a whole number.")
+                Return
+            End If
+            orders.Add(If(text = "", DBNull.Value, CObj(order)))
+        Next
+        Using con As New NpgsqlConnection(ConnectionString)
+            con.Open()
+            Using tran As NpgsqlTransaction = con.BeginTransaction()
+                For i As Integer = 0 To RptDasboard.Items.Count - 1
+                    Dim item As RepeaterItem = RptDasboard.Items(i)
+                    Using cmd As New NpgsqlCommand("INSERT INTO usergroup_dashboards (ug_code, db_code, charttype, dimension, displayorder, active) " &
+                                                   "VALUES (@ug, @db, @type, @dim, @order, @active) ON CONFLICT (ug_code, db_code) DO UPDATE SET " &
+                                                   "charttype = EXCLUDED.charttype, dimension = EXCLUDED.dimension, displayorder = EXCLUDED.displayorder, active = EXCLUDED.active", con, tran)
+                        cmd.Parameters.AddWithValue("ug", CInt(cmbUsers.SelectedValue))
+                        cmd.Parameters.AddWithValue("db", CInt(RowValue(item, "hiddbslno")))
+                        cmd.Parameters.AddWithValue("type", RowValue(item, "cmbType"))
+                        cmd.Parameters.AddWithValue("dim", RowValue(item, "cmbDimension"))
+                        cmd.Parameters.AddWithValue("order", NpgsqlTypes.NpgsqlDbType.Integer, orders(i))
+                        cmd.Parameters.AddWithValue("active", CType(item.FindControl("chkActive"), HtmlInputCheckBox).Checked)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                Next
+                tran.Commit()
+            End Using
+        End Using
+        ShowMessage("Dashboard settings saved.")
+        BindDashboards()
+    End Sub
+
     ' Mono's HtmlSelect clears its markup options when the row is data-bound: bind them back from a copy.
     Protected Sub RptDasboard_ItemCreated(ByVal sender As Object, ByVal e As RepeaterItemEventArgs) Handles RptDasboard.ItemCreated
         For Each id As String In New String() {"cmbType", "cmbDimension"}
@@ -63,6 +103,16 @@ Partial Public Class PharmacyStore_UserGroupwiseDashboardSettings
         btnReset.Attributes("style") = btnReset.Attributes("style")
         divDash.Style("display") = If(chosen, "block", "none")
         btnReset.Style("display") = If(chosen, "inline-block", "none")
+    End Sub
+
+    ' The posted value of a row's hidden field or select.
+    Private Shared Function RowValue(ByVal item As RepeaterItem, ByVal id As String) As String
+        Dim control As Object = item.FindControl(id)
+        Return control.Value
+    End Function
+
+    Private Sub ShowMessage(ByVal message As String)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "message", "alert('" & HttpUtility.JavaScriptStringEncode(message) & "');", True)
     End Sub
 
     Private Shared ReadOnly Property ConnectionString() As String

@@ -1,6 +1,7 @@
 ' Drives the running page over HTTP as a browser does: each post carries the form's fields as last rendered.
 Public Class PageSession
     Public Const Url As String = "http://127.0.0.1:8080/PharmacyStore/UserGroupwiseDashboardSettings.aspx"
+    Public Const ConnectionString As String = "Host=127.0.0.1;Database=pharmacystore;Username=pharmacystore;Password=pharmacystore"
 
     Public Property Html As String
 
@@ -49,6 +50,22 @@ Public Class PageSession
 
     Public Function Shown(ByVal id As String) As Boolean
         Return Not Regex.IsMatch(Regex.Match(Html, "<[^>]* id=""" & id & """[^>]*>").Value, "display\s*:\s*none")
+    End Function
+
+    ' The settings stored for a group, as "dashboard|chart type|dimension|order|active".
+    Public Shared Function Stored(ByVal group As Integer) As String()
+        Dim rows As New List(Of String)
+        Using con As New NpgsqlConnection(ConnectionString),
+              cmd As New NpgsqlCommand("SELECT db_code, charttype, dimension, displayorder, active FROM usergroup_dashboards WHERE ug_code = @ug ORDER BY db_code", con)
+            cmd.Parameters.AddWithValue("ug", group)
+            con.Open()
+            Using reader As NpgsqlDataReader = cmd.ExecuteReader()
+                While reader.Read()
+                    rows.Add(String.Join("|", reader(0), reader(1), reader(2), reader(3), reader(4)))
+                End While
+            End Using
+        End Using
+        Return rows.ToArray()
     End Function
 
     ' Opens the page as last rendered in headless Chromium, runs a script after it and returns the DOM it leaves.

@@ -55,4 +55,39 @@ Public Class PageTests
         Assert.False(page.Shown("btnReset"))
         Assert.Empty(page.Rows())
     End Sub
+
+    <Fact>
+    Public Sub SaveStoresEveryRowOfTheChosenGroup()
+        Dim pharmacists As String() = PageSession.Stored(2)
+        Dim page As New PageSession()
+        page.Post("cmbUsers", "cmbUsers", "3")
+        page.Post("btnSave", "RptDasboard$ctl01$cmbType", "DO", "RptDasboard$ctl01$cmbDimension", "3D", "RptDasboard$ctl01$txtOrder", "2",
+                  "RptDasboard$ctl01$chkActive", "on", "RptDasboard$ctl02$cmbType", "PI", "RptDasboard$ctl02$txtOrder", " 1 ")
+        Assert.Contains("alert('Dashboard settings saved.')", page.Html)
+        Assert.Equal({"1|DO|3D|2|True", "2|CO|2D||False", "3|CO|2D||False", "4|PI|2D|1|False"}, PageSession.Stored(3))
+        Assert.Equal(pharmacists, PageSession.Stored(2))
+
+        page = New PageSession()
+        page.Post("cmbUsers", "cmbUsers", "3")
+        Assert.Equal({"1|Purchase Summary|PI|2D|1|False", "2|Daily Sales|DO|3D|2|True",
+                      "3|Stock Expiry|CO|2D||False", "4|Top Selling Items|CO|2D||False"}, page.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefusesAnOrderThatIsNotAWholeNumber()
+        Dim page As New PageSession()
+        page.Post("cmbUsers", "cmbUsers", "4")
+        page.Post("btnSave", "RptDasboard$ctl01$txtOrder", "1", "RptDasboard$ctl03$txtOrder", "2.5")
+        Assert.Contains("alert('Display order of Stock Expiry must be a whole number.')", page.Html)
+        Assert.Empty(PageSession.Stored(4))
+    End Sub
+
+    <Fact>
+    Public Sub SaveWithNoGroupChosenStoresNothing()
+        Dim before As Integer = Enumerable.Range(1, 4).Sum(Function(group) PageSession.Stored(group).Length)
+        Dim page As New PageSession()
+        page.Post("btnSave")
+        Assert.Contains("alert('Please select a user group.')", page.Html)
+        Assert.Equal(before, Enumerable.Range(1, 4).Sum(Function(group) PageSession.Stored(group).Length))
+    End Sub
 End Class
