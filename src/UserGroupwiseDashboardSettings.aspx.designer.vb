@@ -37,8 +37,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control3() As HtmlTitle
-            Dim title As New HtmlTitle()
-            Return title
+            Return New HtmlTitle()
         End Function
 
         <DebuggerNonUserCode()>
@@ -87,9 +86,8 @@ Namespace ASP
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control2() As HtmlHead
             Dim htmlHead As New HtmlHead("head")
-            Dim title As HtmlTitle = __BuildControl__control3()
             Dim parser As IParserAccessor = htmlHead
-            parser.AddParsedSubObject(title)
+            parser.AddParsedSubObject(__BuildControl__control3())
             parser.AddParsedSubObject(__BuildControl__control4())
             parser.AddParsedSubObject(__BuildControl__control5())
             parser.AddParsedSubObject(__BuildControl__control6())
@@ -214,9 +212,8 @@ Namespace ASP
             selectType.TemplateControl = Me
             selectType.ID = "cmbType"
             CType(selectType, IAttributeAccessor).SetAttribute("style", "width:72%;")
-            Dim columnItem As ListItem = __BuildControl__control15()
             Dim parser As IParserAccessor = selectType
-            parser.AddParsedSubObject(columnItem)
+            parser.AddParsedSubObject(__BuildControl__control15())
             parser.AddParsedSubObject(__BuildControl__control16())
             parser.AddParsedSubObject(__BuildControl__control17())
             Return selectType
@@ -243,9 +240,8 @@ Namespace ASP
             Dim selectDimension As New HtmlSelect()
             selectDimension.TemplateControl = Me
             selectDimension.ID = "cmbDimension"
-            Dim item2D As ListItem = __BuildControl__control19()
             Dim parser As IParserAccessor = selectDimension
-            parser.AddParsedSubObject(item2D)
+            parser.AddParsedSubObject(__BuildControl__control19())
             parser.AddParsedSubObject(__BuildControl__control20())
             Return selectDimension
         End Function
@@ -279,9 +275,8 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control11(ByVal __ctrl As Control)
-            Dim literal As DataBoundLiteralControl = __BuildControl__control12()
             Dim parser As IParserAccessor = __ctrl
-            parser.AddParsedSubObject(literal)
+            parser.AddParsedSubObject(__BuildControl__control12())
             parser.AddParsedSubObject(__BuildControl__control13())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td style=""width: 20.5%; text-align:left"">" & vbCrLf & "                                                "))
             parser.AddParsedSubObject(__BuildControl__control14())
